@@ -11,7 +11,7 @@ Public Class Form1
     Dim UsedMemoryMin As Double = My.Computer.Info.TotalPhysicalMemory  '使用物理メモリーの最小値（仮に物理メモリーを入れている）
     Dim UsedMemorySum As Double = 0  '使用物理メモリーの平均用の積算
     Dim DataCounter As Integer = 0  '積算したデータの数
-    Dim IsDone As Object = False  '記録が終わったかどうか
+    Dim IsDone As Boolean = False  '記録が終わったかどうか
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = "ViewMem 0.01"    'タイトルバーにバージョンを表示
